@@ -9,19 +9,15 @@ namespace spsaxLib
     /// Every event delegate mirrors one method of _ISerialPortSnifferEvents. The ref parameters
     /// must keep this exact shape, or the runtime cannot bind the handler to the event.
     /// </summary>
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(16)]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void _ISerialPortSnifferEvents_OnDTREventHandler([In] [Out] ref bool Dtr, [In] [Out] ref bool ExecuteAction);
     
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(16)]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void _ISerialPortSnifferEvents_OnRTSEventHandler([In] [Out] ref bool Rts, [In] [Out] ref bool ExecuteAction);
     
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(16)]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void _ISerialPortSnifferEvents_OnDSREventHandler([In] [Out] ref bool Dsr, [In] [Out] ref bool ExecuteAction);
     
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(16)]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void _ISerialPortSnifferEvents_OnCTSEventHandler([In] [Out] ref bool Cts, [In] [Out] ref bool ExecuteAction);
     
@@ -29,27 +25,21 @@ namespace spsaxLib
     /// This is the only event whose arguments are input-only. bOpen reports open or close and
     /// szPath is a BSTR path, so nothing set here flows back.
     /// </summary>
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(16)]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void _ISerialPortSnifferEvents_OnOpenCloseEventHandler([In] bool bOpen, [In] [MarshalAs(UnmanagedType.BStr)] string szPath);
     
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(16)]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void _ISerialPortSnifferEvents_OnHandflowEventHandler([In] [Out] ref int ControlHandShake, [In] [Out] ref int FlowReplace, [In] [Out] ref int XOnLimit, [In] [Out] ref int XOffLimit, [In] [Out] ref bool ExecuteAction);
     
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(16)]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void _ISerialPortSnifferEvents_OnBaudRateEventHandler([In] [Out] ref int BaudRate, [In] [Out] ref bool ExecuteAction);
     
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(16)]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void _ISerialPortSnifferEvents_OnLineControlEventHandler([In] [Out] ref int StopBits, [In] [Out] ref int Parity, [In] [Out] ref int WordLength, [In] [Out] ref bool ExecuteAction);
     
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(16)]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void _ISerialPortSnifferEvents_OnRingEventHandler([In] [Out] ref bool Ring, [In] [Out] ref bool ExecuteAction);
     
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(16)]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void _ISerialPortSnifferEvents_OnDCDEventHandler([In] [Out] ref bool Dcd, [In] [Out] ref bool ExecuteAction);
     
@@ -57,11 +47,9 @@ namespace spsaxLib
     /// The data events hand over the first byte and a count, not an array. Reading past the first
     /// byte is only meaningful if the component passes a real buffer.
     /// </summary>
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(16)]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void _ISerialPortSnifferEvents_OnReadDataEventHandler([In] [Out] ref byte Buf, [In] [Out] ref int Count, [In] [Out] ref bool ExecuteAction);
     
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(16)]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void _ISerialPortSnifferEvents_OnWriteDataEventHandler([In] [Out] ref byte Buf, [In] [Out] ref int Count, [In] [Out] ref bool ExecuteAction);
     
@@ -69,23 +57,18 @@ namespace spsaxLib
     /// Data arrives as a VARIANT, usually a byte array. A handler should test the runtime type
     /// before casting, because the marshaled object type depends on what the component sends.
     /// </summary>
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(16)]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void _ISerialPortSnifferEvents_OnReadEventHandler([In] [Out] [MarshalAs(UnmanagedType.Struct)] ref object Data, [In] [Out] ref bool ExecuteAction);
     
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(16)]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void _ISerialPortSnifferEvents_OnWriteEventHandler([In] [Out] [MarshalAs(UnmanagedType.Struct)] ref object Data, [In] [Out] ref bool ExecuteAction);
     
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(16)]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void _ISerialPortSnifferEvents_OnTimeoutsEventHandler([In] [Out] ref int ReadIntervalTimeout, [In] [Out] ref int ReadTotalTimeoutMultiplier, [In] [Out] ref int ReadTotalTimeoutConstant, [In] [Out] ref int WriteTotalTimeoutMultiplier, [In] [Out] ref int WriteTotalTimeoutConstant, [In] [Out] ref bool ExecuteAction);
     
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(16)]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void _ISerialPortSnifferEvents_OnBreakVirtualEventHandler([In] [Out] ref bool bBreak, [In] [Out] ref bool ExecuteAction);
     
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(16)]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void _ISerialPortSnifferEvents_OnBreakRealEventHandler([In] [Out] ref bool bBreak, [In] [Out] ref bool ExecuteAction);
     
@@ -111,9 +94,21 @@ namespace spsaxLib
         [System.Runtime.InteropServices.DispIdAttribute(2)]
         bool Stop();
         
+        [System.Runtime.InteropServices.DispIdAttribute(3)]
+        bool IsSniffed {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+        }
+        
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.InteropServices.DispIdAttribute(4)]
         bool ResetBus();
+        
+        [System.Runtime.InteropServices.DispIdAttribute(5)]
+        int CountPorts {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+        }
         
         /// <summary>
         /// Number selects a port by index, and the name comes back as a BSTR. The range of valid
@@ -123,6 +118,18 @@ namespace spsaxLib
         [System.Runtime.InteropServices.DispIdAttribute(6)]
         [return: MarshalAs(UnmanagedType.BStr)]
         string GetPortName([In] int Number);
+        
+        [System.Runtime.InteropServices.DispIdAttribute(7)]
+        uint VirtualPortHandle {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(8)]
+        uint RealPortHandle {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+        }
         
         /// <summary>
         /// Buf is the first element of the data and Count is the byte count. To send an array, pass
@@ -153,6 +160,61 @@ namespace spsaxLib
         [System.Runtime.InteropServices.DispIdAttribute(12)]
         int WriteVirtualPortVariant([In] [MarshalAs(UnmanagedType.Struct)] object Buff);
         
+        [System.Runtime.InteropServices.DispIdAttribute(13)]
+        string ApplicationName {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            [return: MarshalAs(UnmanagedType.BStr)]
+            get;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(14)]
+        int RealPortParity {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            set;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(15)]
+        int RealPortStopBits {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            set;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(16)]
+        int RealPortDataBits {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            set;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(17)]
+        int RealPortBaudrate {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            set;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(18)]
+        int RealPortControlHandShake {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            set;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(19)]
+        int RealPortFlowReplace {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            set;
+        }
+        
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.InteropServices.DispIdAttribute(20)]
         bool SetRealPortDtr([In] bool Dtr);
@@ -160,6 +222,24 @@ namespace spsaxLib
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.InteropServices.DispIdAttribute(21)]
         bool SetRealPortRts([In] bool Rts);
+        
+        [System.Runtime.InteropServices.DispIdAttribute(22)]
+        bool RealPortDsr {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(23)]
+        bool RealPortCts {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(24)]
+        bool RealPortDcd {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+        }
         
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.InteropServices.DispIdAttribute(25)]
@@ -180,6 +260,18 @@ namespace spsaxLib
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.InteropServices.DispIdAttribute(28)]
         bool SetVirtuakPortDcd([In] bool Dcd);
+        
+        [System.Runtime.InteropServices.DispIdAttribute(29)]
+        bool VirtualPortDtr {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(30)]
+        bool VirtualPortRts {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+        }
         
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.InteropServices.DispIdAttribute(31)]
@@ -334,14 +426,38 @@ namespace spsaxLib
         [System.Runtime.InteropServices.DispIdAttribute(2)]
         public virtual extern bool Stop();
         
+        [System.Runtime.InteropServices.DispIdAttribute(3)]
+        public virtual extern bool IsSniffed {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+        }
+        
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.InteropServices.DispIdAttribute(4)]
         public virtual extern bool ResetBus();
+        
+        [System.Runtime.InteropServices.DispIdAttribute(5)]
+        public virtual extern int CountPorts {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+        }
         
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.InteropServices.DispIdAttribute(6)]
         [return: MarshalAs(UnmanagedType.BStr)]
         public virtual extern string GetPortName([In] int Number);
+        
+        [System.Runtime.InteropServices.DispIdAttribute(7)]
+        public virtual extern uint VirtualPortHandle {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(8)]
+        public virtual extern uint RealPortHandle {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+        }
         
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.InteropServices.DispIdAttribute(9)]
@@ -359,6 +475,61 @@ namespace spsaxLib
         [System.Runtime.InteropServices.DispIdAttribute(12)]
         public virtual extern int WriteVirtualPortVariant([In] [MarshalAs(UnmanagedType.Struct)] object Buff);
         
+        [System.Runtime.InteropServices.DispIdAttribute(13)]
+        public virtual extern string ApplicationName {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            [return: MarshalAs(UnmanagedType.BStr)]
+            get;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(14)]
+        public virtual extern int RealPortParity {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            set;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(15)]
+        public virtual extern int RealPortStopBits {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            set;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(16)]
+        public virtual extern int RealPortDataBits {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            set;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(17)]
+        public virtual extern int RealPortBaudrate {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            set;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(18)]
+        public virtual extern int RealPortControlHandShake {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            set;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(19)]
+        public virtual extern int RealPortFlowReplace {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            set;
+        }
+        
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.InteropServices.DispIdAttribute(20)]
         public virtual extern bool SetRealPortDtr([In] bool Dtr);
@@ -366,6 +537,24 @@ namespace spsaxLib
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.InteropServices.DispIdAttribute(21)]
         public virtual extern bool SetRealPortRts([In] bool Rts);
+        
+        [System.Runtime.InteropServices.DispIdAttribute(22)]
+        public virtual extern bool RealPortDsr {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(23)]
+        public virtual extern bool RealPortCts {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(24)]
+        public virtual extern bool RealPortDcd {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+        }
         
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.InteropServices.DispIdAttribute(25)]
@@ -382,6 +571,18 @@ namespace spsaxLib
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.InteropServices.DispIdAttribute(28)]
         public virtual extern bool SetVirtuakPortDcd([In] bool Dcd);
+        
+        [System.Runtime.InteropServices.DispIdAttribute(29)]
+        public virtual extern bool VirtualPortDtr {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(30)]
+        public virtual extern bool VirtualPortRts {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+        }
         
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.InteropServices.DispIdAttribute(31)]
@@ -402,6 +603,62 @@ namespace spsaxLib
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.InteropServices.DispIdAttribute(34)]
         public virtual extern void SetRealPortHandflow([In] int ControlHandShake, [In] int FlowReplace, [In] int XOnLimit, [In] int XOffLimit, ref bool retVal);
+        
+        public virtual extern event _ISerialPortSnifferEvents_OnDTREventHandler OnDTR;
+        public virtual extern event _ISerialPortSnifferEvents_OnRTSEventHandler OnRTS;
+        public virtual extern event _ISerialPortSnifferEvents_OnDSREventHandler OnDSR;
+        public virtual extern event _ISerialPortSnifferEvents_OnCTSEventHandler OnCTS;
+        public virtual extern event _ISerialPortSnifferEvents_OnOpenCloseEventHandler OnOpenClose;
+        public virtual extern event _ISerialPortSnifferEvents_OnHandflowEventHandler OnHandflow;
+        public virtual extern event _ISerialPortSnifferEvents_OnBaudRateEventHandler OnBaudRate;
+        public virtual extern event _ISerialPortSnifferEvents_OnLineControlEventHandler OnLineControl;
+        public virtual extern event _ISerialPortSnifferEvents_OnRingEventHandler OnRing;
+        public virtual extern event _ISerialPortSnifferEvents_OnDCDEventHandler OnDCD;
+        public virtual extern event _ISerialPortSnifferEvents_OnReadDataEventHandler OnReadData;
+        public virtual extern event _ISerialPortSnifferEvents_OnWriteDataEventHandler OnWriteData;
+        public virtual extern event _ISerialPortSnifferEvents_OnReadEventHandler OnRead;
+        public virtual extern event _ISerialPortSnifferEvents_OnWriteEventHandler OnWrite;
+        public virtual extern event _ISerialPortSnifferEvents_OnTimeoutsEventHandler OnTimeouts;
+        public virtual extern event _ISerialPortSnifferEvents_OnBreakVirtualEventHandler OnBreakVirtual;
+        public virtual extern event _ISerialPortSnifferEvents_OnBreakRealEventHandler OnBreakReal;
+    }
+    
+    /// <summary>
+    /// The events of _ISerialPortSnifferEvents, one per delegate above. The runtime joins each to
+    /// the add_ and remove_ methods of _ISerialPortSnifferEvents_EventProvider.
+    /// </summary>
+    [System.Runtime.InteropServices.ComEventInterfaceAttribute(typeof(_ISerialPortSnifferEvents), typeof(_ISerialPortSnifferEvents_EventProvider))]
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(16)]
+    [System.Runtime.InteropServices.ComVisibleAttribute(false)]
+    public interface _ISerialPortSnifferEvents_Event
+    {
+        event _ISerialPortSnifferEvents_OnDTREventHandler OnDTR;
+        event _ISerialPortSnifferEvents_OnRTSEventHandler OnRTS;
+        event _ISerialPortSnifferEvents_OnDSREventHandler OnDSR;
+        event _ISerialPortSnifferEvents_OnCTSEventHandler OnCTS;
+        event _ISerialPortSnifferEvents_OnOpenCloseEventHandler OnOpenClose;
+        event _ISerialPortSnifferEvents_OnHandflowEventHandler OnHandflow;
+        event _ISerialPortSnifferEvents_OnBaudRateEventHandler OnBaudRate;
+        event _ISerialPortSnifferEvents_OnLineControlEventHandler OnLineControl;
+        event _ISerialPortSnifferEvents_OnRingEventHandler OnRing;
+        event _ISerialPortSnifferEvents_OnDCDEventHandler OnDCD;
+        event _ISerialPortSnifferEvents_OnReadDataEventHandler OnReadData;
+        event _ISerialPortSnifferEvents_OnWriteDataEventHandler OnWriteData;
+        event _ISerialPortSnifferEvents_OnReadEventHandler OnRead;
+        event _ISerialPortSnifferEvents_OnWriteEventHandler OnWrite;
+        event _ISerialPortSnifferEvents_OnTimeoutsEventHandler OnTimeouts;
+        event _ISerialPortSnifferEvents_OnBreakVirtualEventHandler OnBreakVirtual;
+        event _ISerialPortSnifferEvents_OnBreakRealEventHandler OnBreakReal;
+    }
+    
+    /// <summary>
+    /// The coclass interface: ISerialPortSniffer with the events, created as SerialPortSnifferClass.
+    /// </summary>
+    [System.Runtime.InteropServices.ComImportAttribute()]
+    [System.Runtime.InteropServices.GuidAttribute("2B308A6D-3993-434D-B378-7C224DE7C6A4")]
+    [System.Runtime.InteropServices.CoClassAttribute(typeof(SerialPortSnifferClass))]
+    public interface SerialPortSniffer : ISerialPortSniffer, _ISerialPortSnifferEvents_Event
+    {
     }
 }
 #pragma warning restore 1591
