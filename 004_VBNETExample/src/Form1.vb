@@ -101,7 +101,7 @@ Public Class Form1
         len = e.data.GetLength(0)
         ' An empty buffer is neither counted nor logged.
         If (len > 0) Then
-            sMessage = Encoding.ASCII.GetString(e.data)
+            sMessage = Encoding.GetEncoding(28591).GetString(e.data)
             ' Both fields must be non-empty, because String.Replace throws when the search text is
             ' empty. And does not short-circuit, so every operand is always evaluated.
             If (chkOutgoingThread.Checked And edReplaceOut.Text.Length > 0 And edPasteOut.Text.Length > 0) Then
@@ -110,10 +110,10 @@ Public Class Form1
                 ' Otherwise the original bytes pass through untouched.
                 If (sChangedMessage <> sMessage) Then
                     ' convert message from UNICODE to ANSI format
-                    Dim AScii As Encoding = Encoding.ASCII
+                    Dim AScii As Encoding = Encoding.GetEncoding(28591)
                     Dim Unicode As Encoding = Encoding.Unicode
                     Dim unicodeBytes As Byte() = Unicode.GetBytes(sChangedMessage)
-                    ' ASCII gives one byte per character, so the new buffer's length equals
+                    ' Latin-1 gives one byte per character, so the new buffer's length equals
                     ' sChangedMessage.Length. Example: "AB" replaced by "XYZ" turns 2 bytes into
                     ' 3.
                     Dim asciiBytes As Byte() = Encoding.Convert(Unicode, AScii, unicodeBytes)
@@ -287,7 +287,7 @@ Public Class Form1
         len = e.data.GetLength(0)
         ' An empty buffer is neither counted nor logged.
         If (len > 0) Then
-            sMessage = Encoding.ASCII.GetString(e.data)
+            sMessage = Encoding.GetEncoding(28591).GetString(e.data)
             If (chkIncomingThread.Checked And edReplaceIn.Text.Length > 0 And edPasteIn.Text.Length > 0) Then
                 ' replace data in the incoming buffer
                 sChangedMessage = sMessage.Replace(edReplaceIn.Text, edPasteIn.Text)
@@ -295,7 +295,7 @@ Public Class Form1
                 ' Otherwise the received bytes pass through untouched.
                 If (sChangedMessage <> sMessage) Then
                     ' convert message from UNICODE to ANSI format
-                    Dim AScii As Encoding = Encoding.ASCII
+                    Dim AScii As Encoding = Encoding.GetEncoding(28591)
                     Dim Unicode As Encoding = Encoding.Unicode
                     Dim unicodeBytes As Byte() = Unicode.GetBytes(sChangedMessage)
                     Dim asciiBytes As Byte() = Encoding.Convert(Unicode, AScii, unicodeBytes)

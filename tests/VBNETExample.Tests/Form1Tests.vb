@@ -125,6 +125,8 @@ Public Class Form1Tests
         Assert.AreEqual("Sent: 8 bytes", session.Text("lbSent"))
         Assert.AreEqual("Received: 2 bytes", session.Text("lbReceived"))
         StringAssert.Contains("Replace outgoing: abc with: axyzc", Log)
+        Assert.AreEqual("write axyzc" & ChrW(233), session.Send("write abc" & ChrW(233)))
+        Assert.AreEqual("read !" & ChrW(233), session.Send("read OK" & ChrW(233)))
         session.Get(Of TextBox)("edPasteOut").Text = ""
         Assert.AreEqual("write abc", session.Send("write abc"))
     End Sub
