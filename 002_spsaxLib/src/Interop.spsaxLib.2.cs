@@ -96,8 +96,9 @@ namespace spsaxLib {
             System.Threading.Monitor.Enter(this);
             try {
                 // The count is read before any RemoveAt, so len > 1 below means at least one other
-                // subscription still exists.
-                int len = this.m_aEventSinkHelpers.Count;
+                // subscription still exists. With no list, before any add or after the last remove,
+                // len is 0 and nothing changes.
+                int len = ((this.m_aEventSinkHelpers == null) ? 0 : this.m_aEventSinkHelpers.Count);
                 int index = 0;
                 if ((index < len)) {
                     for (; (index < len); index = (index + 1)) {
@@ -163,7 +164,7 @@ namespace spsaxLib {
         public void remove_OnBreakVirtual(_ISerialPortSnifferEvents_OnBreakVirtualEventHandler handler) {
             System.Threading.Monitor.Enter(this);
             try {
-                int len = this.m_aEventSinkHelpers.Count;
+                int len = ((this.m_aEventSinkHelpers == null) ? 0 : this.m_aEventSinkHelpers.Count);
                 int index = 0;
                 if ((index < len)) {
                     for (; (index < len); index = (index + 1)) {
@@ -217,7 +218,7 @@ namespace spsaxLib {
         public void remove_OnTimeouts(_ISerialPortSnifferEvents_OnTimeoutsEventHandler handler) {
             System.Threading.Monitor.Enter(this);
             try {
-                int len = this.m_aEventSinkHelpers.Count;
+                int len = ((this.m_aEventSinkHelpers == null) ? 0 : this.m_aEventSinkHelpers.Count);
                 int index = 0;
                 if ((index < len)) {
                     for (; (index < len); index = (index + 1)) {
@@ -271,7 +272,7 @@ namespace spsaxLib {
         public void remove_OnWrite(_ISerialPortSnifferEvents_OnWriteEventHandler handler) {
             System.Threading.Monitor.Enter(this);
             try {
-                int len = this.m_aEventSinkHelpers.Count;
+                int len = ((this.m_aEventSinkHelpers == null) ? 0 : this.m_aEventSinkHelpers.Count);
                 int index = 0;
                 if ((index < len)) {
                     for (; (index < len); index = (index + 1)) {
@@ -325,7 +326,7 @@ namespace spsaxLib {
         public void remove_OnRead(_ISerialPortSnifferEvents_OnReadEventHandler handler) {
             System.Threading.Monitor.Enter(this);
             try {
-                int len = this.m_aEventSinkHelpers.Count;
+                int len = ((this.m_aEventSinkHelpers == null) ? 0 : this.m_aEventSinkHelpers.Count);
                 int index = 0;
                 if ((index < len)) {
                     for (; (index < len); index = (index + 1)) {
@@ -379,7 +380,7 @@ namespace spsaxLib {
         public void remove_OnWriteData(_ISerialPortSnifferEvents_OnWriteDataEventHandler handler) {
             System.Threading.Monitor.Enter(this);
             try {
-                int len = this.m_aEventSinkHelpers.Count;
+                int len = ((this.m_aEventSinkHelpers == null) ? 0 : this.m_aEventSinkHelpers.Count);
                 int index = 0;
                 if ((index < len)) {
                     for (; (index < len); index = (index + 1)) {
@@ -433,7 +434,7 @@ namespace spsaxLib {
         public void remove_OnReadData(_ISerialPortSnifferEvents_OnReadDataEventHandler handler) {
             System.Threading.Monitor.Enter(this);
             try {
-                int len = this.m_aEventSinkHelpers.Count;
+                int len = ((this.m_aEventSinkHelpers == null) ? 0 : this.m_aEventSinkHelpers.Count);
                 int index = 0;
                 if ((index < len)) {
                     for (; (index < len); index = (index + 1)) {
@@ -487,7 +488,7 @@ namespace spsaxLib {
         public void remove_OnDCD(_ISerialPortSnifferEvents_OnDCDEventHandler handler) {
             System.Threading.Monitor.Enter(this);
             try {
-                int len = this.m_aEventSinkHelpers.Count;
+                int len = ((this.m_aEventSinkHelpers == null) ? 0 : this.m_aEventSinkHelpers.Count);
                 int index = 0;
                 if ((index < len)) {
                     for (; (index < len); index = (index + 1)) {
@@ -541,7 +542,7 @@ namespace spsaxLib {
         public void remove_OnRing(_ISerialPortSnifferEvents_OnRingEventHandler handler) {
             System.Threading.Monitor.Enter(this);
             try {
-                int len = this.m_aEventSinkHelpers.Count;
+                int len = ((this.m_aEventSinkHelpers == null) ? 0 : this.m_aEventSinkHelpers.Count);
                 int index = 0;
                 if ((index < len)) {
                     for (; (index < len); index = (index + 1)) {
@@ -595,7 +596,7 @@ namespace spsaxLib {
         public void remove_OnLineControl(_ISerialPortSnifferEvents_OnLineControlEventHandler handler) {
             System.Threading.Monitor.Enter(this);
             try {
-                int len = this.m_aEventSinkHelpers.Count;
+                int len = ((this.m_aEventSinkHelpers == null) ? 0 : this.m_aEventSinkHelpers.Count);
                 int index = 0;
                 if ((index < len)) {
                     for (; (index < len); index = (index + 1)) {
@@ -649,7 +650,7 @@ namespace spsaxLib {
         public void remove_OnBaudRate(_ISerialPortSnifferEvents_OnBaudRateEventHandler handler) {
             System.Threading.Monitor.Enter(this);
             try {
-                int len = this.m_aEventSinkHelpers.Count;
+                int len = ((this.m_aEventSinkHelpers == null) ? 0 : this.m_aEventSinkHelpers.Count);
                 int index = 0;
                 if ((index < len)) {
                     for (; (index < len); index = (index + 1)) {
@@ -703,7 +704,7 @@ namespace spsaxLib {
         public void remove_OnHandflow(_ISerialPortSnifferEvents_OnHandflowEventHandler handler) {
             System.Threading.Monitor.Enter(this);
             try {
-                int len = this.m_aEventSinkHelpers.Count;
+                int len = ((this.m_aEventSinkHelpers == null) ? 0 : this.m_aEventSinkHelpers.Count);
                 int index = 0;
                 if ((index < len)) {
                     for (; (index < len); index = (index + 1)) {
@@ -757,7 +758,7 @@ namespace spsaxLib {
         public void remove_OnOpenClose(_ISerialPortSnifferEvents_OnOpenCloseEventHandler handler) {
             System.Threading.Monitor.Enter(this);
             try {
-                int len = this.m_aEventSinkHelpers.Count;
+                int len = ((this.m_aEventSinkHelpers == null) ? 0 : this.m_aEventSinkHelpers.Count);
                 int index = 0;
                 if ((index < len)) {
                     for (; (index < len); index = (index + 1)) {
@@ -811,7 +812,7 @@ namespace spsaxLib {
         public void remove_OnCTS(_ISerialPortSnifferEvents_OnCTSEventHandler handler) {
             System.Threading.Monitor.Enter(this);
             try {
-                int len = this.m_aEventSinkHelpers.Count;
+                int len = ((this.m_aEventSinkHelpers == null) ? 0 : this.m_aEventSinkHelpers.Count);
                 int index = 0;
                 if ((index < len)) {
                     for (; (index < len); index = (index + 1)) {
@@ -865,7 +866,7 @@ namespace spsaxLib {
         public void remove_OnDSR(_ISerialPortSnifferEvents_OnDSREventHandler handler) {
             System.Threading.Monitor.Enter(this);
             try {
-                int len = this.m_aEventSinkHelpers.Count;
+                int len = ((this.m_aEventSinkHelpers == null) ? 0 : this.m_aEventSinkHelpers.Count);
                 int index = 0;
                 if ((index < len)) {
                     for (; (index < len); index = (index + 1)) {
@@ -919,7 +920,7 @@ namespace spsaxLib {
         public void remove_OnRTS(_ISerialPortSnifferEvents_OnRTSEventHandler handler) {
             System.Threading.Monitor.Enter(this);
             try {
-                int len = this.m_aEventSinkHelpers.Count;
+                int len = ((this.m_aEventSinkHelpers == null) ? 0 : this.m_aEventSinkHelpers.Count);
                 int index = 0;
                 if ((index < len)) {
                     for (; (index < len); index = (index + 1)) {
@@ -973,7 +974,7 @@ namespace spsaxLib {
         public void remove_OnDTR(_ISerialPortSnifferEvents_OnDTREventHandler handler) {
             System.Threading.Monitor.Enter(this);
             try {
-                int len = this.m_aEventSinkHelpers.Count;
+                int len = ((this.m_aEventSinkHelpers == null) ? 0 : this.m_aEventSinkHelpers.Count);
                 int index = 0;
                 if ((index < len)) {
                     for (; (index < len); index = (index + 1)) {

@@ -64,6 +64,8 @@ namespace Sniffer.Tests
             List<string> calls = new List<string>();
             spsaxLib._ISerialPortSnifferEvents_OnDTREventHandler first = (ref bool dtr, ref bool execute) => { calls.Add("first " + dtr); execute = false; };
             spsaxLib._ISerialPortSnifferEvents_OnDTREventHandler second = (ref bool dtr, ref bool execute) => calls.Add("second " + dtr);
+            provider.OnDTR -= first;
+            Assert.AreEqual(0, point.Sinks.Count);
             provider.OnDTR += first;
             provider.OnDTR += second;
             provider.OnBaudRate += (ref int baudRate, ref bool execute) => baudRate = 1200;
