@@ -31,28 +31,11 @@ namespace spsaxLib {
         /// </summary>
         private void Init() {
             UCOMIConnectionPoint pCP = null;
-            // The 16 bytes form the interface ID passed to FindConnectionPoint. This Guid
-            // constructor accepts exactly 16 bytes.
-            System.Guid tmp = new System.Guid(new byte[] {
-                        176,
-                        94,
-                        93,
-                        82,
-                        81,
-                        36,
-                        23,
-                        65,
-                        155,
-                        59,
-                        35,
-                        177,
-                        138,
-                        211,
-                        48,
-                        223});
+            // The ID of the event interface, whose connection point the container is asked for.
+            System.Guid iid = typeof(_ISerialPortSnifferEvents).GUID;
             // If this call throws, m_ConnectionPoint stays null, so the next add runs Init again.
-            m_ConnectionPointContainer.FindConnectionPoint(ref tmp, out pCP);
-            this.m_ConnectionPoint = ((UCOMIConnectionPoint)(pCP));
+            m_ConnectionPointContainer.FindConnectionPoint(ref iid, out pCP);
+            this.m_ConnectionPoint = pCP;
             // A fresh list goes with each new connection point, because the old list was set to
             // null along with the old connection.
             m_aEventSinkHelpers = new System.Collections.ArrayList();
@@ -76,12 +59,12 @@ namespace spsaxLib {
                 int cookie = 0;
                 // Advise runs before Add. If it throws, the list keeps no helper for a connection
                 // that was never made.
-                this.m_ConnectionPoint.Advise(((object)(helper)), out cookie);
+                this.m_ConnectionPoint.Advise(helper, out cookie);
                 // The cookie identifies this one connection, and remove passes it to Unadvise to
                 // drop exactly this sink.
                 helper.m_dwCookie = cookie;
                 helper.m_OnBreakRealDelegate = handler;
-                this.m_aEventSinkHelpers.Add(((object)(helper)));
+                this.m_aEventSinkHelpers.Add(helper);
             }
             finally {
                 System.Threading.Monitor.Exit(this);
@@ -147,10 +130,10 @@ namespace spsaxLib {
                 }
                 _ISerialPortSnifferEvents_SinkHelper helper = new _ISerialPortSnifferEvents_SinkHelper();
                 int cookie = 0;
-                this.m_ConnectionPoint.Advise(((object)(helper)), out cookie);
+                this.m_ConnectionPoint.Advise(helper, out cookie);
                 helper.m_dwCookie = cookie;
                 helper.m_OnBreakVirtualDelegate = handler;
-                this.m_aEventSinkHelpers.Add(((object)(helper)));
+                this.m_aEventSinkHelpers.Add(helper);
             }
             finally {
                 System.Threading.Monitor.Exit(this);
@@ -201,10 +184,10 @@ namespace spsaxLib {
                 }
                 _ISerialPortSnifferEvents_SinkHelper helper = new _ISerialPortSnifferEvents_SinkHelper();
                 int cookie = 0;
-                this.m_ConnectionPoint.Advise(((object)(helper)), out cookie);
+                this.m_ConnectionPoint.Advise(helper, out cookie);
                 helper.m_dwCookie = cookie;
                 helper.m_OnTimeoutsDelegate = handler;
-                this.m_aEventSinkHelpers.Add(((object)(helper)));
+                this.m_aEventSinkHelpers.Add(helper);
             }
             finally {
                 System.Threading.Monitor.Exit(this);
@@ -255,10 +238,10 @@ namespace spsaxLib {
                 }
                 _ISerialPortSnifferEvents_SinkHelper helper = new _ISerialPortSnifferEvents_SinkHelper();
                 int cookie = 0;
-                this.m_ConnectionPoint.Advise(((object)(helper)), out cookie);
+                this.m_ConnectionPoint.Advise(helper, out cookie);
                 helper.m_dwCookie = cookie;
                 helper.m_OnWriteDelegate = handler;
-                this.m_aEventSinkHelpers.Add(((object)(helper)));
+                this.m_aEventSinkHelpers.Add(helper);
             }
             finally {
                 System.Threading.Monitor.Exit(this);
@@ -309,10 +292,10 @@ namespace spsaxLib {
                 }
                 _ISerialPortSnifferEvents_SinkHelper helper = new _ISerialPortSnifferEvents_SinkHelper();
                 int cookie = 0;
-                this.m_ConnectionPoint.Advise(((object)(helper)), out cookie);
+                this.m_ConnectionPoint.Advise(helper, out cookie);
                 helper.m_dwCookie = cookie;
                 helper.m_OnReadDelegate = handler;
-                this.m_aEventSinkHelpers.Add(((object)(helper)));
+                this.m_aEventSinkHelpers.Add(helper);
             }
             finally {
                 System.Threading.Monitor.Exit(this);
@@ -363,10 +346,10 @@ namespace spsaxLib {
                 }
                 _ISerialPortSnifferEvents_SinkHelper helper = new _ISerialPortSnifferEvents_SinkHelper();
                 int cookie = 0;
-                this.m_ConnectionPoint.Advise(((object)(helper)), out cookie);
+                this.m_ConnectionPoint.Advise(helper, out cookie);
                 helper.m_dwCookie = cookie;
                 helper.m_OnWriteDataDelegate = handler;
-                this.m_aEventSinkHelpers.Add(((object)(helper)));
+                this.m_aEventSinkHelpers.Add(helper);
             }
             finally {
                 System.Threading.Monitor.Exit(this);
@@ -417,10 +400,10 @@ namespace spsaxLib {
                 }
                 _ISerialPortSnifferEvents_SinkHelper helper = new _ISerialPortSnifferEvents_SinkHelper();
                 int cookie = 0;
-                this.m_ConnectionPoint.Advise(((object)(helper)), out cookie);
+                this.m_ConnectionPoint.Advise(helper, out cookie);
                 helper.m_dwCookie = cookie;
                 helper.m_OnReadDataDelegate = handler;
-                this.m_aEventSinkHelpers.Add(((object)(helper)));
+                this.m_aEventSinkHelpers.Add(helper);
             }
             finally {
                 System.Threading.Monitor.Exit(this);
@@ -471,10 +454,10 @@ namespace spsaxLib {
                 }
                 _ISerialPortSnifferEvents_SinkHelper helper = new _ISerialPortSnifferEvents_SinkHelper();
                 int cookie = 0;
-                this.m_ConnectionPoint.Advise(((object)(helper)), out cookie);
+                this.m_ConnectionPoint.Advise(helper, out cookie);
                 helper.m_dwCookie = cookie;
                 helper.m_OnDCDDelegate = handler;
-                this.m_aEventSinkHelpers.Add(((object)(helper)));
+                this.m_aEventSinkHelpers.Add(helper);
             }
             finally {
                 System.Threading.Monitor.Exit(this);
@@ -525,10 +508,10 @@ namespace spsaxLib {
                 }
                 _ISerialPortSnifferEvents_SinkHelper helper = new _ISerialPortSnifferEvents_SinkHelper();
                 int cookie = 0;
-                this.m_ConnectionPoint.Advise(((object)(helper)), out cookie);
+                this.m_ConnectionPoint.Advise(helper, out cookie);
                 helper.m_dwCookie = cookie;
                 helper.m_OnRingDelegate = handler;
-                this.m_aEventSinkHelpers.Add(((object)(helper)));
+                this.m_aEventSinkHelpers.Add(helper);
             }
             finally {
                 System.Threading.Monitor.Exit(this);
@@ -579,10 +562,10 @@ namespace spsaxLib {
                 }
                 _ISerialPortSnifferEvents_SinkHelper helper = new _ISerialPortSnifferEvents_SinkHelper();
                 int cookie = 0;
-                this.m_ConnectionPoint.Advise(((object)(helper)), out cookie);
+                this.m_ConnectionPoint.Advise(helper, out cookie);
                 helper.m_dwCookie = cookie;
                 helper.m_OnLineControlDelegate = handler;
-                this.m_aEventSinkHelpers.Add(((object)(helper)));
+                this.m_aEventSinkHelpers.Add(helper);
             }
             finally {
                 System.Threading.Monitor.Exit(this);
@@ -633,10 +616,10 @@ namespace spsaxLib {
                 }
                 _ISerialPortSnifferEvents_SinkHelper helper = new _ISerialPortSnifferEvents_SinkHelper();
                 int cookie = 0;
-                this.m_ConnectionPoint.Advise(((object)(helper)), out cookie);
+                this.m_ConnectionPoint.Advise(helper, out cookie);
                 helper.m_dwCookie = cookie;
                 helper.m_OnBaudRateDelegate = handler;
-                this.m_aEventSinkHelpers.Add(((object)(helper)));
+                this.m_aEventSinkHelpers.Add(helper);
             }
             finally {
                 System.Threading.Monitor.Exit(this);
@@ -687,10 +670,10 @@ namespace spsaxLib {
                 }
                 _ISerialPortSnifferEvents_SinkHelper helper = new _ISerialPortSnifferEvents_SinkHelper();
                 int cookie = 0;
-                this.m_ConnectionPoint.Advise(((object)(helper)), out cookie);
+                this.m_ConnectionPoint.Advise(helper, out cookie);
                 helper.m_dwCookie = cookie;
                 helper.m_OnHandflowDelegate = handler;
-                this.m_aEventSinkHelpers.Add(((object)(helper)));
+                this.m_aEventSinkHelpers.Add(helper);
             }
             finally {
                 System.Threading.Monitor.Exit(this);
@@ -741,10 +724,10 @@ namespace spsaxLib {
                 }
                 _ISerialPortSnifferEvents_SinkHelper helper = new _ISerialPortSnifferEvents_SinkHelper();
                 int cookie = 0;
-                this.m_ConnectionPoint.Advise(((object)(helper)), out cookie);
+                this.m_ConnectionPoint.Advise(helper, out cookie);
                 helper.m_dwCookie = cookie;
                 helper.m_OnOpenCloseDelegate = handler;
-                this.m_aEventSinkHelpers.Add(((object)(helper)));
+                this.m_aEventSinkHelpers.Add(helper);
             }
             finally {
                 System.Threading.Monitor.Exit(this);
@@ -795,10 +778,10 @@ namespace spsaxLib {
                 }
                 _ISerialPortSnifferEvents_SinkHelper helper = new _ISerialPortSnifferEvents_SinkHelper();
                 int cookie = 0;
-                this.m_ConnectionPoint.Advise(((object)(helper)), out cookie);
+                this.m_ConnectionPoint.Advise(helper, out cookie);
                 helper.m_dwCookie = cookie;
                 helper.m_OnCTSDelegate = handler;
-                this.m_aEventSinkHelpers.Add(((object)(helper)));
+                this.m_aEventSinkHelpers.Add(helper);
             }
             finally {
                 System.Threading.Monitor.Exit(this);
@@ -849,10 +832,10 @@ namespace spsaxLib {
                 }
                 _ISerialPortSnifferEvents_SinkHelper helper = new _ISerialPortSnifferEvents_SinkHelper();
                 int cookie = 0;
-                this.m_ConnectionPoint.Advise(((object)(helper)), out cookie);
+                this.m_ConnectionPoint.Advise(helper, out cookie);
                 helper.m_dwCookie = cookie;
                 helper.m_OnDSRDelegate = handler;
-                this.m_aEventSinkHelpers.Add(((object)(helper)));
+                this.m_aEventSinkHelpers.Add(helper);
             }
             finally {
                 System.Threading.Monitor.Exit(this);
@@ -903,10 +886,10 @@ namespace spsaxLib {
                 }
                 _ISerialPortSnifferEvents_SinkHelper helper = new _ISerialPortSnifferEvents_SinkHelper();
                 int cookie = 0;
-                this.m_ConnectionPoint.Advise(((object)(helper)), out cookie);
+                this.m_ConnectionPoint.Advise(helper, out cookie);
                 helper.m_dwCookie = cookie;
                 helper.m_OnRTSDelegate = handler;
-                this.m_aEventSinkHelpers.Add(((object)(helper)));
+                this.m_aEventSinkHelpers.Add(helper);
             }
             finally {
                 System.Threading.Monitor.Exit(this);
@@ -957,10 +940,10 @@ namespace spsaxLib {
                 }
                 _ISerialPortSnifferEvents_SinkHelper helper = new _ISerialPortSnifferEvents_SinkHelper();
                 int cookie = 0;
-                this.m_ConnectionPoint.Advise(((object)(helper)), out cookie);
+                this.m_ConnectionPoint.Advise(helper, out cookie);
                 helper.m_dwCookie = cookie;
                 helper.m_OnDTRDelegate = handler;
-                this.m_aEventSinkHelpers.Add(((object)(helper)));
+                this.m_aEventSinkHelpers.Add(helper);
             }
             finally {
                 System.Threading.Monitor.Exit(this);
