@@ -79,7 +79,7 @@ namespace spsaxLib
     /// </summary>
     [System.Runtime.InteropServices.ComImportAttribute()]
     [System.Runtime.InteropServices.GuidAttribute("2B308A6D-3993-434D-B378-7C224DE7C6A4")]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(4288)))]
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(4288)]
     public interface ISerialPortSniffer
     {
         
@@ -302,13 +302,13 @@ namespace spsaxLib
     }
     
     /// <summary>
-    /// Outgoing event interface. InterfaceType 2 makes it dispatch-only, so the component calls
-    /// these handlers by DispId, not by slot order. A DispId here must match the one the component
-    /// fires, or the handler is never called.
+    /// Outgoing event interface. InterfaceIsIDispatch makes it dispatch-only, so the component
+    /// calls these handlers by DispId, not by slot order. A DispId here must match the one the
+    /// component fires, or the handler is never called.
     /// </summary>
     [System.Runtime.InteropServices.ComImportAttribute()]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(4096)]
-    [System.Runtime.InteropServices.InterfaceTypeAttribute(((short)(2)))]
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable)]
+    [System.Runtime.InteropServices.InterfaceTypeAttribute(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)]
     [System.Runtime.InteropServices.GuidAttribute("525D5EB0-2451-4117-9B3B-23B18AD330DF")]
     public interface _ISerialPortSnifferEvents
     {
@@ -407,8 +407,8 @@ namespace spsaxLib
     /// </summary>
     [System.Runtime.InteropServices.ComImportAttribute()]
     [System.Runtime.InteropServices.GuidAttribute("17C5D00B-44A9-4AE0-9DFF-FDA79B9A7DA3")]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(6)))]
-    [System.Runtime.InteropServices.ClassInterfaceAttribute(((short)(0)))]
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(6)]
+    [System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None)]
     [System.Runtime.InteropServices.ComSourceInterfacesAttribute("spsaxLib._ISerialPortSnifferEvents\0\0")]
     public class SerialPortSnifferClass : ISerialPortSniffer, SerialPortSniffer, _ISerialPortSnifferEvents_Event
     {
@@ -628,7 +628,7 @@ namespace spsaxLib
     /// the add_ and remove_ methods of _ISerialPortSnifferEvents_EventProvider.
     /// </summary>
     [System.Runtime.InteropServices.ComEventInterfaceAttribute(typeof(_ISerialPortSnifferEvents), typeof(_ISerialPortSnifferEvents_EventProvider))]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(16)]
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FHidden)]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public interface _ISerialPortSnifferEvents_Event
     {
