@@ -55,21 +55,21 @@ namespace spsaxLib {
         /// Every handler method follows one rule: if no delegate is stored for the event, the call
         /// returns without doing anything and the ref arguments go back to the caller unchanged.
         /// </summary>
-        public void OnBreakReal(ref bool a, ref bool b) {
+        public void OnBreakReal(ref bool bBreak, ref bool ExecuteAction) {
             #pragma warning disable 618
             if ((this.m_OnBreakRealDelegate != null)) {
                 // Arguments are passed by ref, so whatever the handler assigns to them is what the
                 // event source sees once this call returns.
-                this.m_OnBreakRealDelegate(ref a, ref b);
+                this.m_OnBreakRealDelegate(ref bBreak, ref ExecuteAction);
                 return;
             }
             #pragma warning restore 618
         }
         
-        public void OnBreakVirtual(ref bool a, ref bool b) {
+        public void OnBreakVirtual(ref bool bBreak, ref bool ExecuteAction) {
             #pragma warning disable 618
             if ((this.m_OnBreakVirtualDelegate != null)) {
-                this.m_OnBreakVirtualDelegate(ref a, ref b);
+                this.m_OnBreakVirtualDelegate(ref bBreak, ref ExecuteAction);
                 return;
             }
             #pragma warning restore 618
@@ -79,10 +79,10 @@ namespace spsaxLib {
         /// The six values pass straight to the handler in the same order; changing the order here
         /// without changing the delegate type would swap values silently.
         /// </summary>
-        public void OnTimeouts(ref int a, ref int b, ref int c, ref int d, ref int e, ref bool f) {
+        public void OnTimeouts(ref int ReadIntervalTimeout, ref int ReadTotalTimeoutMultiplier, ref int ReadTotalTimeoutConstant, ref int WriteTotalTimeoutMultiplier, ref int WriteTotalTimeoutConstant, ref bool ExecuteAction) {
             #pragma warning disable 618
             if ((this.m_OnTimeoutsDelegate != null)) {
-                this.m_OnTimeoutsDelegate(ref a, ref b, ref c, ref d, ref e, ref f);
+                this.m_OnTimeoutsDelegate(ref ReadIntervalTimeout, ref ReadTotalTimeoutMultiplier, ref ReadTotalTimeoutConstant, ref WriteTotalTimeoutMultiplier, ref WriteTotalTimeoutConstant, ref ExecuteAction);
                 return;
             }
             #pragma warning restore 618
@@ -92,19 +92,19 @@ namespace spsaxLib {
         /// The payload is typed object, so the handler has to check what it actually holds before
         /// casting it.
         /// </summary>
-        public void OnWrite(ref object a, ref bool b) {
+        public void OnWrite(ref object Data, ref bool ExecuteAction) {
             #pragma warning disable 618
             if ((this.m_OnWriteDelegate != null)) {
-                this.m_OnWriteDelegate(ref a, ref b);
+                this.m_OnWriteDelegate(ref Data, ref ExecuteAction);
                 return;
             }
             #pragma warning restore 618
         }
         
-        public void OnRead(ref object a, ref bool b) {
+        public void OnRead(ref object Data, ref bool ExecuteAction) {
             #pragma warning disable 618
             if ((this.m_OnReadDelegate != null)) {
-                this.m_OnReadDelegate(ref a, ref b);
+                this.m_OnReadDelegate(ref Data, ref ExecuteAction);
                 return;
             }
             #pragma warning restore 618
@@ -112,39 +112,39 @@ namespace spsaxLib {
         
         /// <summary>
         /// The data arrives as a single byte passed by ref, not an array; any buffer the handler
-        /// needs must be reached from that reference together with the count in b.
+        /// needs must be reached from that reference together with Count.
         /// </summary>
-        public void OnWriteData(ref byte a, ref int b, ref bool c) {
+        public void OnWriteData(ref byte Buf, ref int Count, ref bool ExecuteAction) {
             #pragma warning disable 618
             if ((this.m_OnWriteDataDelegate != null)) {
-                this.m_OnWriteDataDelegate(ref a, ref b, ref c);
+                this.m_OnWriteDataDelegate(ref Buf, ref Count, ref ExecuteAction);
                 return;
             }
             #pragma warning restore 618
         }
         
-        public void OnReadData(ref byte a, ref int b, ref bool c) {
+        public void OnReadData(ref byte Buf, ref int Count, ref bool ExecuteAction) {
             #pragma warning disable 618
             if ((this.m_OnReadDataDelegate != null)) {
-                this.m_OnReadDataDelegate(ref a, ref b, ref c);
+                this.m_OnReadDataDelegate(ref Buf, ref Count, ref ExecuteAction);
                 return;
             }
             #pragma warning restore 618
         }
         
-        public void OnDCD(ref bool a, ref bool b) {
+        public void OnDCD(ref bool Dcd, ref bool ExecuteAction) {
             #pragma warning disable 618
             if ((this.m_OnDCDDelegate != null)) {
-                this.m_OnDCDDelegate(ref a, ref b);
+                this.m_OnDCDDelegate(ref Dcd, ref ExecuteAction);
                 return;
             }
             #pragma warning restore 618
         }
         
-        public void OnRing(ref bool a, ref bool b) {
+        public void OnRing(ref bool Ring, ref bool ExecuteAction) {
             #pragma warning disable 618
             if ((this.m_OnRingDelegate != null)) {
-                this.m_OnRingDelegate(ref a, ref b);
+                this.m_OnRingDelegate(ref Ring, ref ExecuteAction);
                 return;
             }
             #pragma warning restore 618
@@ -154,19 +154,19 @@ namespace spsaxLib {
         /// The three ints and the flag pass through by position, so this order has to match the
         /// delegate signature.
         /// </summary>
-        public void OnLineControl(ref int a, ref int b, ref int c, ref bool d) {
+        public void OnLineControl(ref int StopBits, ref int Parity, ref int WordLength, ref bool ExecuteAction) {
             #pragma warning disable 618
             if ((this.m_OnLineControlDelegate != null)) {
-                this.m_OnLineControlDelegate(ref a, ref b, ref c, ref d);
+                this.m_OnLineControlDelegate(ref StopBits, ref Parity, ref WordLength, ref ExecuteAction);
                 return;
             }
             #pragma warning restore 618
         }
         
-        public void OnBaudRate(ref int a, ref bool b) {
+        public void OnBaudRate(ref int BaudRate, ref bool ExecuteAction) {
             #pragma warning disable 618
             if ((this.m_OnBaudRateDelegate != null)) {
-                this.m_OnBaudRateDelegate(ref a, ref b);
+                this.m_OnBaudRateDelegate(ref BaudRate, ref ExecuteAction);
                 return;
             }
             #pragma warning restore 618
@@ -176,10 +176,10 @@ namespace spsaxLib {
         /// The four ints and the flag pass by position; the order has to match the handler
         /// delegate.
         /// </summary>
-        public void OnHandflow(ref int a, ref int b, ref int c, ref int d, ref bool e) {
+        public void OnHandflow(ref int ControlHandShake, ref int FlowReplace, ref int XOnLimit, ref int XOffLimit, ref bool ExecuteAction) {
             #pragma warning disable 618
             if ((this.m_OnHandflowDelegate != null)) {
-                this.m_OnHandflowDelegate(ref a, ref b, ref c, ref d, ref e);
+                this.m_OnHandflowDelegate(ref ControlHandShake, ref FlowReplace, ref XOnLimit, ref XOffLimit, ref ExecuteAction);
                 return;
             }
             #pragma warning restore 618
@@ -189,46 +189,46 @@ namespace spsaxLib {
         /// Unlike the other events, both arguments are passed by value, so a handler cannot send a
         /// changed value back to the caller.
         /// </summary>
-        public void OnOpenClose(bool a, string b) {
+        public void OnOpenClose(bool bOpen, string szPath) {
             #pragma warning disable 618
             if ((this.m_OnOpenCloseDelegate != null)) {
-                this.m_OnOpenCloseDelegate(a, b);
+                this.m_OnOpenCloseDelegate(bOpen, szPath);
                 return;
             }
             #pragma warning restore 618
         }
         
-        public void OnCTS(ref bool a, ref bool b) {
+        public void OnCTS(ref bool Cts, ref bool ExecuteAction) {
             #pragma warning disable 618
             if ((this.m_OnCTSDelegate != null)) {
-                this.m_OnCTSDelegate(ref a, ref b);
+                this.m_OnCTSDelegate(ref Cts, ref ExecuteAction);
                 return;
             }
             #pragma warning restore 618
         }
         
-        public void OnDSR(ref bool a, ref bool b) {
+        public void OnDSR(ref bool Dsr, ref bool ExecuteAction) {
             #pragma warning disable 618
             if ((this.m_OnDSRDelegate != null)) {
-                this.m_OnDSRDelegate(ref a, ref b);
+                this.m_OnDSRDelegate(ref Dsr, ref ExecuteAction);
                 return;
             }
             #pragma warning restore 618
         }
         
-        public void OnRTS(ref bool a, ref bool b) {
+        public void OnRTS(ref bool Rts, ref bool ExecuteAction) {
             #pragma warning disable 618
             if ((this.m_OnRTSDelegate != null)) {
-                this.m_OnRTSDelegate(ref a, ref b);
+                this.m_OnRTSDelegate(ref Rts, ref ExecuteAction);
                 return;
             }
             #pragma warning restore 618
         }
         
-        public void OnDTR(ref bool a, ref bool b) {
+        public void OnDTR(ref bool Dtr, ref bool ExecuteAction) {
             #pragma warning disable 618
             if ((this.m_OnDTRDelegate != null)) {
-                this.m_OnDTRDelegate(ref a, ref b);
+                this.m_OnDTRDelegate(ref Dtr, ref ExecuteAction);
                 return;
             }
             #pragma warning restore 618
