@@ -496,21 +496,21 @@ namespace csExample
 			this.axSerialPortSniffer.OcxState = ((System.Windows.Forms.AxHost.State)(resources.GetObject("axSerialPortSniffer.OcxState")));
 			this.axSerialPortSniffer.Size = new System.Drawing.Size(32, 32);
 			this.axSerialPortSniffer.TabIndex = 6;
-			this.axSerialPortSniffer.OnCTS += new AxspsaxLib._ISerialPortSnifferEvents_OnCTSEventHandler(this.axSerialPortSniffer1_OnCTS);
-			this.axSerialPortSniffer.OnRead += new AxspsaxLib._ISerialPortSnifferEvents_OnReadEventHandler(this.axSerialPortSniffer1_OnRead);
-			this.axSerialPortSniffer.OnLineControl += new AxspsaxLib._ISerialPortSnifferEvents_OnLineControlEventHandler(this.axSerialPortSniffer1_OnLineControl);
-			this.axSerialPortSniffer.OnHandflow += new AxspsaxLib._ISerialPortSnifferEvents_OnHandflowEventHandler(this.axSerialPortSniffer1_OnHandflow);
-			this.axSerialPortSniffer.OnWrite += new AxspsaxLib._ISerialPortSnifferEvents_OnWriteEventHandler(this.axSerialPortSniffer1_OnWrite);
+			this.axSerialPortSniffer.OnCTS += new AxspsaxLib._ISerialPortSnifferEvents_OnCTSEventHandler(this.axSerialPortSniffer_OnCTS);
+			this.axSerialPortSniffer.OnRead += new AxspsaxLib._ISerialPortSnifferEvents_OnReadEventHandler(this.axSerialPortSniffer_OnRead);
+			this.axSerialPortSniffer.OnLineControl += new AxspsaxLib._ISerialPortSnifferEvents_OnLineControlEventHandler(this.axSerialPortSniffer_OnLineControl);
+			this.axSerialPortSniffer.OnHandflow += new AxspsaxLib._ISerialPortSnifferEvents_OnHandflowEventHandler(this.axSerialPortSniffer_OnHandflow);
+			this.axSerialPortSniffer.OnWrite += new AxspsaxLib._ISerialPortSnifferEvents_OnWriteEventHandler(this.axSerialPortSniffer_OnWrite);
 			this.axSerialPortSniffer.OnBreakVirtual += new AxspsaxLib._ISerialPortSnifferEvents_OnBreakVirtualEventHandler(this.axSerialPortSniffer_OnBreakVirtual);
-			this.axSerialPortSniffer.OnRing += new AxspsaxLib._ISerialPortSnifferEvents_OnRingEventHandler(this.axSerialPortSniffer_OnRing_1);
-			this.axSerialPortSniffer.OnDCD += new AxspsaxLib._ISerialPortSnifferEvents_OnDCDEventHandler(this.axSerialPortSniffer1_OnDCD);
-			this.axSerialPortSniffer.OnDTR += new AxspsaxLib._ISerialPortSnifferEvents_OnDTREventHandler(this.axSerialPortSniffer1_OnDTR);
+			this.axSerialPortSniffer.OnRing += new AxspsaxLib._ISerialPortSnifferEvents_OnRingEventHandler(this.axSerialPortSniffer_OnRing);
+			this.axSerialPortSniffer.OnDCD += new AxspsaxLib._ISerialPortSnifferEvents_OnDCDEventHandler(this.axSerialPortSniffer_OnDCD);
+			this.axSerialPortSniffer.OnDTR += new AxspsaxLib._ISerialPortSnifferEvents_OnDTREventHandler(this.axSerialPortSniffer_OnDTR);
 			this.axSerialPortSniffer.OnBreakReal += new AxspsaxLib._ISerialPortSnifferEvents_OnBreakRealEventHandler(this.axSerialPortSniffer_OnBreakReal);
-			this.axSerialPortSniffer.OnBaudRate += new AxspsaxLib._ISerialPortSnifferEvents_OnBaudRateEventHandler(this.axSerialPortSniffer1_OnBaudRate);
-			this.axSerialPortSniffer.OnDSR += new AxspsaxLib._ISerialPortSnifferEvents_OnDSREventHandler(this.axSerialPortSniffer1_OnDSR);
-			this.axSerialPortSniffer.OnTimeouts += new AxspsaxLib._ISerialPortSnifferEvents_OnTimeoutsEventHandler(this.axSerialPortSniffer1_OnTimeouts);
-			this.axSerialPortSniffer.OnRTS += new AxspsaxLib._ISerialPortSnifferEvents_OnRTSEventHandler(this.axSerialPortSniffer1_OnRTS);
-			this.axSerialPortSniffer.OnOpenClose += new AxspsaxLib._ISerialPortSnifferEvents_OnOpenCloseEventHandler(this.axSerialPortSniffer1_OnOpenClose);
+			this.axSerialPortSniffer.OnBaudRate += new AxspsaxLib._ISerialPortSnifferEvents_OnBaudRateEventHandler(this.axSerialPortSniffer_OnBaudRate);
+			this.axSerialPortSniffer.OnDSR += new AxspsaxLib._ISerialPortSnifferEvents_OnDSREventHandler(this.axSerialPortSniffer_OnDSR);
+			this.axSerialPortSniffer.OnTimeouts += new AxspsaxLib._ISerialPortSnifferEvents_OnTimeoutsEventHandler(this.axSerialPortSniffer_OnTimeouts);
+			this.axSerialPortSniffer.OnRTS += new AxspsaxLib._ISerialPortSnifferEvents_OnRTSEventHandler(this.axSerialPortSniffer_OnRTS);
+			this.axSerialPortSniffer.OnOpenClose += new AxspsaxLib._ISerialPortSnifferEvents_OnOpenCloseEventHandler(this.axSerialPortSniffer_OnOpenClose);
 			// 
 			// FormMain
 			// 
@@ -651,7 +651,7 @@ namespace csExample
 			}
 		}
 
-		private void axSerialPortSniffer1_OnBaudRate(object sender, AxspsaxLib._ISerialPortSnifferEvents_OnBaudRateEvent e)
+		private void axSerialPortSniffer_OnBaudRate(object sender, AxspsaxLib._ISerialPortSnifferEvents_OnBaudRateEvent e)
 		{
 			AddLog("Baudrate has been changed to " + e.baudRate);
 			lbBaudrate.Text = "Baudrate: " + e.baudRate.ToString();
@@ -666,37 +666,37 @@ namespace csExample
 			return "OFF";
 		}
 
-		private void axSerialPortSniffer1_OnCTS(object sender, AxspsaxLib._ISerialPortSnifferEvents_OnCTSEvent e)
+		private void axSerialPortSniffer_OnCTS(object sender, AxspsaxLib._ISerialPortSnifferEvents_OnCTSEvent e)
 		{
 			AddLog("CTS state is " + State(e.cts));				
 			lbCTS.Text = "CTS: " + State(e.cts);
 		}
 
-		private void axSerialPortSniffer1_OnDSR(object sender, AxspsaxLib._ISerialPortSnifferEvents_OnDSREvent e)
+		private void axSerialPortSniffer_OnDSR(object sender, AxspsaxLib._ISerialPortSnifferEvents_OnDSREvent e)
 		{
 			AddLog("DSR state is " + State(e.dsr));
 			lbDSR.Text = "DSR: " + State(e.dsr);
 		}
 
-		private void axSerialPortSniffer1_OnDTR(object sender, AxspsaxLib._ISerialPortSnifferEvents_OnDTREvent e)
+		private void axSerialPortSniffer_OnDTR(object sender, AxspsaxLib._ISerialPortSnifferEvents_OnDTREvent e)
 		{			
 			AddLog("DTR state is " + State(e.dtr));
 			lbDTR.Text = "DTR: " + State(e.dtr);
 		}
  
-		private void axSerialPortSniffer1_OnRTS(object sender, AxspsaxLib._ISerialPortSnifferEvents_OnRTSEvent e)
+		private void axSerialPortSniffer_OnRTS(object sender, AxspsaxLib._ISerialPortSnifferEvents_OnRTSEvent e)
 		{
 			AddLog("RTS state is " + State(e.rts));				
 			lbRTS.Text = "RTS: " + State(e.rts);
 		}
 
-		private void axSerialPortSniffer1_OnDCD(object sender, AxspsaxLib._ISerialPortSnifferEvents_OnDCDEvent e)
+		private void axSerialPortSniffer_OnDCD(object sender, AxspsaxLib._ISerialPortSnifferEvents_OnDCDEvent e)
 		{
 			AddLog("DCD state is " + State(e.dcd));
 			lbDCD.Text = "DCD: " + State(e.dcd);
 		}
 
-		private void axSerialPortSniffer1_OnHandflow(object sender, AxspsaxLib._ISerialPortSnifferEvents_OnHandflowEvent e)
+		private void axSerialPortSniffer_OnHandflow(object sender, AxspsaxLib._ISerialPortSnifferEvents_OnHandflowEvent e)
 		{	
 			AddLog("Flow control is changed to:");
 			AddLog(string.Format("    ControlHandShake  = {0:X}",e.controlHandShake)); 
@@ -722,7 +722,7 @@ namespace csExample
 				lbFlowControl.Text += "None";
 		}
 
-		private void axSerialPortSniffer1_OnLineControl(object sender, AxspsaxLib._ISerialPortSnifferEvents_OnLineControlEvent e)
+		private void axSerialPortSniffer_OnLineControl(object sender, AxspsaxLib._ISerialPortSnifferEvents_OnLineControlEvent e)
 		{	
 			AddLog("Line control is changed to:");
 			AddLog(string.Format("    WordLen = {0:X}",e.wordLength)); 
@@ -779,7 +779,7 @@ namespace csExample
 			}
 		}
 		
-		private void axSerialPortSniffer1_OnTimeouts(object sender, AxspsaxLib._ISerialPortSnifferEvents_OnTimeoutsEvent e)
+		private void axSerialPortSniffer_OnTimeouts(object sender, AxspsaxLib._ISerialPortSnifferEvents_OnTimeoutsEvent e)
 		{
 			AddLog("Timeouts is changed to:");
 			AddLog(string.Format("   RIT  = {0:D}",e.readIntervalTimeout));
@@ -794,7 +794,7 @@ namespace csExample
 			lbWTTC.Text ="WTTC: "  + string.Format("{0:D}",e.writeTotalTimeoutConstant);
 		}
 
-		private void axSerialPortSniffer1_OnOpenClose(object sender, AxspsaxLib._ISerialPortSnifferEvents_OnOpenCloseEvent e)
+		private void axSerialPortSniffer_OnOpenClose(object sender, AxspsaxLib._ISerialPortSnifferEvents_OnOpenCloseEvent e)
 		{
 			AddLog("====================================");
 			AddLog("Serial port " + (e.bOpen ? "opened." : "closed"));
@@ -807,7 +807,7 @@ namespace csExample
 			}
 		}
 
-		private void axSerialPortSniffer1_OnWrite(object sender, AxspsaxLib._ISerialPortSnifferEvents_OnWriteEvent e)
+		private void axSerialPortSniffer_OnWrite(object sender, AxspsaxLib._ISerialPortSnifferEvents_OnWriteEvent e)
 		{
 			string strDataSent = "";
 			// The payload arrives as an untyped object. When it is not an array, nothing is
@@ -850,7 +850,7 @@ namespace csExample
 			}			
 		}
 
-		private void axSerialPortSniffer1_OnRead(object sender, AxspsaxLib._ISerialPortSnifferEvents_OnReadEvent e)
+		private void axSerialPortSniffer_OnRead(object sender, AxspsaxLib._ISerialPortSnifferEvents_OnReadEvent e)
 		{
 			string strDataReceived = "";
 			Array d = e.data as Array;
@@ -882,7 +882,7 @@ namespace csExample
 			}			
 		}
 
-		private void axSerialPortSniffer_OnRing_1(object sender, AxspsaxLib._ISerialPortSnifferEvents_OnRingEvent e)
+		private void axSerialPortSniffer_OnRing(object sender, AxspsaxLib._ISerialPortSnifferEvents_OnRingEvent e)
 		{	
 			AddLog("Ring state is " + State(e.ring));
 		} 
