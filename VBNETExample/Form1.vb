@@ -110,18 +110,18 @@ Public Class Form1
                 ' Otherwise the original bytes pass through untouched.
                 If (sChangedMessage <> sMessage) Then
                     ' convert message from UNICODE to ANSI format
-                    Dim AScii As Encoding = Encoding.GetEncoding(28591)
+                    Dim Latin1 As Encoding = Encoding.GetEncoding(28591)
                     Dim Unicode As Encoding = Encoding.Unicode
                     Dim unicodeBytes As Byte() = Unicode.GetBytes(sChangedMessage)
                     ' Latin-1 gives one byte per character, so the new buffer's length equals
                     ' sChangedMessage.Length. Example: "AB" replaced by "XYZ" turns 2 bytes into
                     ' 3.
-                    Dim asciiBytes As Byte() = Encoding.Convert(Unicode, AScii, unicodeBytes)
+                    Dim latin1Bytes As Byte() = Encoding.Convert(Unicode, Latin1, unicodeBytes)
 
                     ' Assigning e.data replaces the bytes that continue through the port. The sent
                     ' count below is taken after this, so it counts the bytes passed on, not the
                     ' bytes the application wrote.
-                    e.data = asciiBytes
+                    e.data = latin1Bytes
                     AddLog("Replace outgoing: " + sMessage + " with: " + sChangedMessage)
 
                     sMessage = sChangedMessage
@@ -295,14 +295,14 @@ Public Class Form1
                 ' Otherwise the received bytes pass through untouched.
                 If (sChangedMessage <> sMessage) Then
                     ' convert message from UNICODE to ANSI format
-                    Dim AScii As Encoding = Encoding.GetEncoding(28591)
+                    Dim Latin1 As Encoding = Encoding.GetEncoding(28591)
                     Dim Unicode As Encoding = Encoding.Unicode
                     Dim unicodeBytes As Byte() = Unicode.GetBytes(sChangedMessage)
-                    Dim asciiBytes As Byte() = Encoding.Convert(Unicode, AScii, unicodeBytes)
+                    Dim latin1Bytes As Byte() = Encoding.Convert(Unicode, Latin1, unicodeBytes)
 
                     ' The received count below is taken after this assignment, so it reflects the
                     ' replaced buffer.
-                    e.data = asciiBytes
+                    e.data = latin1Bytes
 
                     AddLog("Replace incoming: " + sMessage + " with: " + sChangedMessage)
 
