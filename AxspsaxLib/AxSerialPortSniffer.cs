@@ -898,10 +898,9 @@ namespace AxspsaxLib
         }
 
         /// <summary>
-        /// DispIds are written in hex from here on, and 0x10 is 16. They must stay equal to the
-        /// control's own dispatch IDs.
+        /// DispIds must stay equal to the control's own dispatch IDs.
         /// </summary>
-        [DispId(0x10), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+        [DispId(16), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
         public virtual int RealPortDataBits
         {
             get
@@ -925,7 +924,7 @@ namespace AxspsaxLib
         /// <summary>
         /// The baud rate is an int passed to and from the control as is.
         /// </summary>
-        [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), DispId(0x11)]
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), DispId(17)]
         public virtual int RealPortBaudrate
         {
             get
@@ -949,7 +948,7 @@ namespace AxspsaxLib
         /// <summary>
         /// Same get and set pattern, with this property's name in both exceptions.
         /// </summary>
-        [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), DispId(0x12)]
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), DispId(18)]
         public virtual int RealPortControlHandShake
         {
             get
@@ -970,7 +969,7 @@ namespace AxspsaxLib
             }
         }
 
-        [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), DispId(0x13)]
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), DispId(19)]
         public virtual int RealPortFlowReplace
         {
             get
@@ -995,7 +994,7 @@ namespace AxspsaxLib
         /// Read-only, since no setter exists for this line on the real port. RealPortCts and
         /// RealPortDcd below are read-only in the same way.
         /// </summary>
-        [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), DispId(0x16)]
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), DispId(22)]
         public virtual bool RealPortDsr
         {
             get
@@ -1008,7 +1007,7 @@ namespace AxspsaxLib
             }
         }
 
-        [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), DispId(0x17)]
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), DispId(23)]
         public virtual bool RealPortCts
         {
             get
@@ -1021,7 +1020,7 @@ namespace AxspsaxLib
             }
         }
 
-        [DispId(0x18), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+        [DispId(24), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
         public virtual bool RealPortDcd
         {
             get
@@ -1035,10 +1034,10 @@ namespace AxspsaxLib
         }
 
         /// <summary>
-        /// DispId 0x1d is 29. Together with VirtualPortRts it gives read access to the two
+        /// Together with VirtualPortRts it gives read access to the two
         /// virtual-port lines that have no setter here.
         /// </summary>
-        [DispId(0x1d), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+        [DispId(29), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
         public virtual bool VirtualPortDtr
         {
             get
@@ -1051,9 +1050,6 @@ namespace AxspsaxLib
             }
         }
 
-        /// <summary>
-        /// DispId 30 is written in decimal and equals 0x1e.
-        /// </summary>
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), DispId(30)]
         public virtual bool VirtualPortRts
         {
